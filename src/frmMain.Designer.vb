@@ -35,6 +35,7 @@ Partial Class frmMain
         Me.Label4 = New System.Windows.Forms.Label
         Me.btnClose = New System.Windows.Forms.Button
         Me.btnBurn = New System.Windows.Forms.Button
+        Me.btnDownload = New System.Windows.Forms.Button
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.SaveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -65,7 +66,7 @@ Partial Class frmMain
         '
         'btnRetrieve
         '
-        Me.btnRetrieve.Location = New System.Drawing.Point(51, 140)
+        Me.btnRetrieve.Location = New System.Drawing.Point(16, 140)
         Me.btnRetrieve.Name = "btnRetrieve"
         Me.btnRetrieve.Size = New System.Drawing.Size(75, 30)
         Me.btnRetrieve.TabIndex = 6
@@ -142,7 +143,7 @@ Partial Class frmMain
         '
         'btnClose
         '
-        Me.btnClose.Location = New System.Drawing.Point(213, 140)
+        Me.btnClose.Location = New System.Drawing.Point(259, 140)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(75, 30)
         Me.btnClose.TabIndex = 7
@@ -151,12 +152,21 @@ Partial Class frmMain
         '
         'btnBurn
         '
-        Me.btnBurn.Location = New System.Drawing.Point(132, 140)
+        Me.btnBurn.Location = New System.Drawing.Point(178, 140)
         Me.btnBurn.Name = "btnBurn"
         Me.btnBurn.Size = New System.Drawing.Size(75, 30)
         Me.btnBurn.TabIndex = 5
         Me.btnBurn.Text = "&Program"
         Me.btnBurn.UseVisualStyleBackColor = True
+        '
+        'btnDownload
+        '
+        Me.btnDownload.Location = New System.Drawing.Point(97, 140)
+        Me.btnDownload.Name = "btnDownload"
+        Me.btnDownload.Size = New System.Drawing.Size(75, 30)
+        Me.btnDownload.TabIndex = 4
+        Me.btnDownload.Text = "&Download"
+        Me.btnDownload.UseVisualStyleBackColor = True
         '
         'MenuStrip1
         '
@@ -327,6 +337,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.btnBurn)
+        Me.Controls.Add(Me.btnDownload)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
@@ -362,6 +373,7 @@ Partial Class frmMain
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents btnBurn As System.Windows.Forms.Button
+    Friend WithEvents btnDownload As System.Windows.Forms.Button
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -287,7 +287,7 @@ Public Class frmMain
 #End Region
 
 #Region "Download Button"
-    Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
         DownloadSettings()
     End Sub
 #End Region

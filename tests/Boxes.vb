@@ -25,6 +25,10 @@ Module Boxes
         Return captions
     End Function
 
+    ''' <summary>
+    ''' Calls WriteSettings or ReadSettings, the methods that File > Save and File > Open hand the
+    ''' chosen file name to.
+    ''' </summary>
     Function Invoke(ByVal form As frmMain, ByVal method As String, ByVal fname As String) As Object
         Return GetType(frmMain).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {fname})
     End Function

@@ -416,38 +416,38 @@ Public Class frmMain
 
         ' Lines are read in the order WriteSettings writes them: run, hold, delay, step. Values
         ' are not range-checked here; that happens on send.
-        Dim r As New StreamReader(fname)
+        Using r As New StreamReader(fname)
 
-        sText = r.ReadLine()
-        ' Takes the text after the last colon, skipping the colon and the space after it. A line
-        ' with no colon loses only its first character.
-        sText = sText.Substring(sText.LastIndexOf(":") + 2)
+            sText = r.ReadLine()
+            ' Takes the text after the last colon, skipping the colon and the space after it. A line
+            ' with no colon loses only its first character.
+            sText = sText.Substring(sText.LastIndexOf(":") + 2)
 
-        tbRunCurrent.Text = sText
+            tbRunCurrent.Text = sText
 
-        sText = r.ReadLine()
-        sText = sText.Substring(sText.LastIndexOf(":") + 2)
+            sText = r.ReadLine()
+            sText = sText.Substring(sText.LastIndexOf(":") + 2)
 
-        tbHoldCurrent.Text = sText
+            tbHoldCurrent.Text = sText
 
-        sText = r.ReadLine()
-        sText = sText.Substring(sText.LastIndexOf(":") + 2)
+            sText = r.ReadLine()
+            sText = sText.Substring(sText.LastIndexOf(":") + 2)
 
-        tbDelayTime.Text = sText
+            tbDelayTime.Text = sText
 
-        sText = r.ReadLine()
-        sText = sText.Substring(sText.LastIndexOf(":") + 2)
+            sText = r.ReadLine()
+            sText = sText.Substring(sText.LastIndexOf(":") + 2)
 
-        'check to make sure value exists
-        If cmbStepMode.Items.IndexOf(sText) = -1 Then
-            MessageBox.Show("Invalid Step mode in file", "Invalid File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            cmbStepMode.SelectedIndex = 0
-        Else
-            cmbStepMode.SelectedIndex = cmbStepMode.Items.IndexOf(sText)
-        End If
+            'check to make sure value exists
+            If cmbStepMode.Items.IndexOf(sText) = -1 Then
+                MessageBox.Show("Invalid Step mode in file", "Invalid File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                cmbStepMode.SelectedIndex = 0
+            Else
+                cmbStepMode.SelectedIndex = cmbStepMode.Items.IndexOf(sText)
+            End If
 
 
-        r.Close()
+        End Using
 
     End Sub
 

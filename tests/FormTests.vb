@@ -33,7 +33,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub OpenWithAnUnlistedStepModeSaysInvalidFileAndSelectsFull()
+    Public Sub OpenWithAnUnlistedStepModeSelectsFullAndOneTooShortLeavesTheFileClosed()
         Dim fname As String = IO.Path.GetTempFileName()
         IO.File.WriteAllLines(fname, {"Run Current: 1", "Hold Current: 0.5", "Delay Time: 0.1", "Step Mode: 1/3"})
         Using form As New frmMain
@@ -42,6 +42,14 @@ Public Class FormTests
             Assert.Equal({"Invalid File"}, CaptionsOf(Sub() Invoke(form, "ReadSettings", fname)))
             Assert.Equal("Full", form.cmbStepMode.Text)
         End Using
+        ' Open fails on a file of two lines; File > Save to that file then works.
+        IO.File.WriteAllLines(fname, {"Run Current: 1", "Hold Current: 0.5"})
+        Using form As New frmMain
+            form.Show()
+            Assert.ThrowsAny(Of Exception)(Function() Invoke(form, "ReadSettings", fname))
+            Invoke(form, "WriteSettings", fname)
+        End Using
+        Assert.Equal(4, IO.File.ReadAllLines(fname).Length)
     End Sub
 
     <Fact>

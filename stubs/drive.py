@@ -31,7 +31,7 @@ def parse_settings(text):
         [float(f) for f in fields]
     except ValueError:
         return None
-    return ",".join(fields) if len(fields) == 4 else None
+    return text if len(fields) == 4 else None
 
 
 def answer(message):

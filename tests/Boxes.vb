@@ -33,4 +33,18 @@ Module Boxes
         Return GetType(frmMain).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {fname})
     End Function
 
+    ''' <summary>
+    ''' Enter fills the four settings fields (run, hold, delay, step mode); Fields reads them in that order.
+    ''' </summary>
+    Sub Enter(ByVal form As frmMain, ByVal run As String, ByVal hold As String, ByVal delay As String, ByVal stepMode As String)
+        form.tbRunCurrent.Text = run
+        form.tbHoldCurrent.Text = hold
+        form.tbDelayTime.Text = delay
+        form.cmbStepMode.Text = stepMode
+    End Sub
+
+    Function Fields(ByVal form As frmMain) As String()
+        Return {form.tbRunCurrent.Text, form.tbHoldCurrent.Text, form.tbDelayTime.Text, form.cmbStepMode.Text}
+    End Function
+
 End Module

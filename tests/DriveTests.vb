@@ -13,17 +13,6 @@ Public Class DriveTests
         Return form
     End Function
 
-    Private Sub Enter(ByVal form As frmMain, ByVal run As String, ByVal hold As String, ByVal delay As String, ByVal stepMode As String)
-        form.tbRunCurrent.Text = run
-        form.tbHoldCurrent.Text = hold
-        form.tbDelayTime.Text = delay
-        form.cmbStepMode.Text = stepMode
-    End Sub
-
-    Private Function Fields(ByVal form As frmMain) As String()
-        Return {form.tbRunCurrent.Text, form.tbHoldCurrent.Text, form.tbDelayTime.Text, form.cmbStepMode.Text}
-    End Function
-
     Private Function Recall(ByVal form As frmMain) As String()
         Assert.Empty(CaptionsOf(Sub() form.btnRetrieve.PerformClick()))
         Return Fields(form)

@@ -5,7 +5,7 @@ Public Class FormTests
         Using form As New frmMain
             form.Show()
             Assert.Equal("Lanvidor Zalmezo PDE User Interface", form.Text)
-            Assert.Equal({"0", "0", "0.05", "Full"}, {form.tbRunCurrent.Text, form.tbHoldCurrent.Text, form.tbDelayTime.Text, form.cmbStepMode.Text})
+            Assert.Equal({"0", "0", "0.05", "Full"}, Fields(form))
             Assert.Equal(IO.Ports.SerialPort.GetPortNames(), form.cmbCommPort.Items.Cast(Of String)())
             Assert.Equal(0, form.cmbCommPort.SelectedIndex)
             Assert.Equal("The RMS current when stepping", form.ToolTip1.GetToolTip(form.tbRunCurrent))
@@ -18,17 +18,14 @@ Public Class FormTests
         Dim fname As String = IO.Path.GetTempFileName()
         Using form As New frmMain
             form.Show()
-            form.tbRunCurrent.Text = "1.5"
-            form.tbHoldCurrent.Text = "0.5"
-            form.tbDelayTime.Text = "0.1"
-            form.cmbStepMode.Text = "1/8"
+            Enter(form, "1.5", "0.5", "0.1", "1/8")
             Invoke(form, "WriteSettings", fname)
         End Using
         Assert.Equal({"Run Current: 1.5", "Hold Current: 0.5", "Delay Time: 0.1", "Step Mode: 1/8"}, IO.File.ReadAllLines(fname))
         Using form As New frmMain
             form.Show()
             Invoke(form, "ReadSettings", fname)
-            Assert.Equal({"1.5", "0.5", "0.1", "1/8"}, {form.tbRunCurrent.Text, form.tbHoldCurrent.Text, form.tbDelayTime.Text, form.cmbStepMode.Text})
+            Assert.Equal({"1.5", "0.5", "0.1", "1/8"}, Fields(form))
         End Using
     End Sub
 

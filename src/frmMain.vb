@@ -538,7 +538,7 @@ Public Class frmMain
 
     Private Sub DCM4826XToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DCM4826XToolStripMenuItem.Click
         Try
-            Dim MyProcess As Process = System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\DCM4826X manual.pdf")
+            Process.Start(My.Application.Info.DirectoryPath & "\DCM4826X manual.pdf")
         Catch ex As Exception
             ' Exception messages are compared as exact text. Any other wording, such as a
             ' localized one, shows the generic message.
@@ -554,7 +554,7 @@ Public Class frmMain
 
     Private Sub Size17IntegratedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Size17IntegratedToolStripMenuItem.Click
         Try
-            Dim MyProcess As Process = System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\Size 17 integrated PDE manual.pdf")
+            Process.Start(My.Application.Info.DirectoryPath & "\Size 17 integrated PDE manual.pdf")
         Catch ex As Exception
             If ex.Message = "The system cannot find the file specified" Then
                 MessageBox.Show("Unable to find Hardware Manual.")

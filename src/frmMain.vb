@@ -99,8 +99,8 @@ Public Class frmMain
                 Dim sInputString As String = "D"
                 ' Values go out in thousandths. 1.5 Arms becomes 1500 and 0.05 seconds becomes 50,
                 ' so a packet reads D1500,500,50,64 followed by a carriage return.
-                Dim current_value As Double = Double.Parse(tbRunCurrent.Text) * 1000
-                sInputString &= current_value.ToString & ","
+                Dim runValue As Double = Double.Parse(tbRunCurrent.Text) * 1000
+                sInputString &= runValue.ToString & ","
 
                 Dim holdValue As Double = Double.Parse(tbHoldCurrent.Text) * 1000
                 sInputString &= holdValue.ToString & ","
@@ -171,8 +171,8 @@ Public Class frmMain
                 Dim sInputString As String = "B"
                 ToolStripProgressBar1.Value = 1
                 Me.Refresh()
-                Dim current_value As Double = Double.Parse(tbRunCurrent.Text) * 1000
-                sInputString &= current_value.ToString & ","
+                Dim runValue As Double = Double.Parse(tbRunCurrent.Text) * 1000
+                sInputString &= runValue.ToString & ","
                 ToolStripProgressBar1.Value = 2
                 Me.Refresh()
                 Dim holdValue As Double = Double.Parse(tbHoldCurrent.Text) * 1000
@@ -237,11 +237,11 @@ Public Class frmMain
                 If TypeOf ctrl Is TextBox Then ctrl.BackColor = normColor
             Next
 
-            Dim current_value As Double
+            Dim fieldValue As Double
 
             'Check the RunCurrent value
-            If Double.TryParse(tbRunCurrent.Text, current_value) Then
-                If (current_value > maxCurrent) Or (current_value < 0) Then
+            If Double.TryParse(tbRunCurrent.Text, fieldValue) Then
+                If (fieldValue > maxCurrent) Or (fieldValue < 0) Then
                     tbRunCurrent.BackColor = errColor
                     bError = True
                 End If
@@ -251,8 +251,8 @@ Public Class frmMain
             End If
 
             'Check the HoldCurrent value
-            If Double.TryParse(tbHoldCurrent.Text, current_value) Then
-                If (current_value > maxCurrent) Or (current_value < 0) Then
+            If Double.TryParse(tbHoldCurrent.Text, fieldValue) Then
+                If (fieldValue > maxCurrent) Or (fieldValue < 0) Then
                     tbHoldCurrent.BackColor = errColor
                     bError = True
                 End If
@@ -262,8 +262,8 @@ Public Class frmMain
             End If
 
             'Check the DelayTime value
-            If Double.TryParse(tbDelayTime.Text, current_value) Then
-                If (current_value > maxDelay) Or (current_value < minDelay) Then
+            If Double.TryParse(tbDelayTime.Text, fieldValue) Then
+                If (fieldValue > maxDelay) Or (fieldValue < minDelay) Then
                     tbDelayTime.BackColor = errColor
                     bError = True
                 End If
